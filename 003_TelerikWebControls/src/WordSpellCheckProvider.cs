@@ -128,9 +128,9 @@ namespace Telerik.WebControls
 		{
 			get
 			{
-				// For example, with AllCaps set, the masked value is non-zero and this returns
+				// For example, with IgnoreAllCaps set, the masked value is non-zero and this returns
 				// false.
-				return (WordIgnoreOptions & WordIgnoreOptions.AllCaps) == 0;
+				return (WordIgnoreOptions & WordIgnoreOptions.IgnoreAllCaps) == 0;
 			}
 		} 
 
@@ -138,7 +138,7 @@ namespace Telerik.WebControls
 		{
 			get
 			{				
-				return (WordIgnoreOptions & WordIgnoreOptions.RepeatedWord) == 0;			
+				return (WordIgnoreOptions & WordIgnoreOptions.IgnoreRepeat) == 0;			
 			} 
 		}
 
@@ -146,7 +146,7 @@ namespace Telerik.WebControls
 		{
 			get
 			{
-				return (WordIgnoreOptions & WordIgnoreOptions.Capitalized) == 0;				
+				return (WordIgnoreOptions & WordIgnoreOptions.IgnoreCapitalLetters) == 0;				
 			}
 		} 
 
@@ -154,7 +154,7 @@ namespace Telerik.WebControls
 		{
 			get
 			{
-				return (WordIgnoreOptions & WordIgnoreOptions.WordWithDigits) == 0;				
+				return (WordIgnoreOptions & WordIgnoreOptions.IgnoreWordsWithNumbers) == 0;				
 			}
 		}
         public WordIgnoreOptions WordIgnoreOptions
@@ -238,7 +238,7 @@ namespace Telerik.WebControls
 		private SpellingSuggestions GetSuggestionsForRange(MicrosoftTextWord word)
 		{
 			Range wordRange = word.Container;
-			// Passed as IgnoreUppercase, so it is true exactly when AllCaps is set in
+			// Passed as IgnoreUppercase, so it is true exactly when IgnoreAllCaps is set in
 			// WordIgnoreOptions.
 			object checkAllCaps = !CheckAllCaps;
 			return wordRange.GetSpellingSuggestions(ref missing, ref checkAllCaps, ref missing, ref missing, 
