@@ -1,9 +1,14 @@
 #!/bin/bash
-# Builds the libraries, the Word stand-in and the tests, then runs every test under Mono.
+# Builds everything and runs every test under Mono: the libraries on the Word stand-in, then the
+# example site's pages over HTTP against the site that serve.sh starts (and stops again).
 set -e
 cd "$(dirname "$0")"
-xunit=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+xunit="mono $HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 for part in 002_TelerikWebControls 003_TelerikWebControls; do
 	dotnet build -nologo -v q $part/tests
-	mono $xunit $part/tests/bin/Telerik.WebControls.Tests.dll -noshadow
+	$xunit $part/tests/bin/Telerik.WebControls.Tests.dll -noshadow
 done
+dotnet build -nologo -v q 001_TelerikSpellExamplesVB/tests
+./serve.sh
+trap './serve.sh stop' EXIT
+$xunit 001_TelerikSpellExamplesVB/tests/bin/TelerikSpellExamplesVB.Tests.dll -noshadow
