@@ -27,4 +27,31 @@ Public Class PageTests
         CallbackWords(path, "RadSpell1", "a" & word)
         Assert.Empty(CallbackWords(path, "RadSpell1", "cOur " & word & " widget"))
     End Sub
+
+    ''' <summary>
+    ''' The postback target of a grid command link, by its text and row.
+    ''' </summary>
+    Private Function GridCommand(ByVal page As String, ByVal command As String, ByVal row As Integer) As String
+        Return Regex.Matches(page, "__doPostBack\(&#39;([^&]+)&#39;,&#39;&#39;\)"">" & command & "<")(row).Groups(1).Value
+    End Function
+
+    <Fact>
+    Public Sub GridSpellEditsCancelsUpdatesAndDeletesNews()
+        Const path As String = "/Programming/GridSpell/Default.aspx"
+        Dim page As String = GetPage(path)
+        Assert.Contains("03/01/2006", page)
+
+        Dim editing As String = Post(path, page, "__EVENTTARGET", GridCommand(page, "Edit", 0))
+        Dim editBox As String = Regex.Match(editing, "<textarea [^>]*name=""([^""]+)""").Groups(1).Value
+        Assert.EndsWith("textBox1", editBox)
+        Assert.DoesNotContain("<textarea", Post(path, editing, "__EVENTTARGET", GridCommand(editing, "Cancel", 0)))
+
+        page = Post(path, editing, editBox, "Updated news text.", "__EVENTTARGET", GridCommand(editing, "Update", 0))
+        Assert.Contains("Updated news text.", page)
+        Assert.DoesNotContain("03/01/2006", page)
+
+        page = Post(path, page, "__EVENTTARGET", GridCommand(page, "Delete", 2))
+        Assert.DoesNotContain("Skins change the look", page)
+        Assert.Contains("Updated news text.", page)
+    End Sub
 End Class
