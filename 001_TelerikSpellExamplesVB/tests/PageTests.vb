@@ -54,4 +54,24 @@ Public Class PageTests
         Assert.DoesNotContain("Skins change the look", page)
         Assert.Contains("Updated news text.", page)
     End Sub
+
+    <Fact>
+    Public Sub ServiceAnswersASoapCall()
+        Dim service As New Telerik.SpellExamplesVB.Programming.ServerApi.SpellCheckerService()
+        service.Url = Root & "/Programming/ServerApi/SpellCheckerServiceVB.asmx"
+        Dim errors = service.SpellCheckText("A mistaek here")
+
+        Assert.Equal("mistaek", errors.Single().MistakenWord)
+        Assert.Equal(2, errors(0).OffsetInText)
+        Assert.Contains("mistake", errors(0).Suggestions)
+    End Sub
+
+    <Fact>
+    Public Sub ServerApiListsMistakesWithSuggestions()
+        Const path As String = "/Programming/ServerApi/Default.aspx"
+        Dim page As String = Post(path, GetPage(path), "text", "A mistaek and anothr", "spellButton", "Check")
+
+        Assert.Equal({"mistaek", "anothr"}, From m As Match In Regex.Matches(page, "wordLabel_\d"" [^>]*>([^<]*)<") Select m.Groups(1).Value)
+        Assert.Contains("<option value=""another"">", page)
+    End Sub
 End Class

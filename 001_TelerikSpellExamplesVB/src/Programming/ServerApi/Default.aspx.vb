@@ -34,7 +34,7 @@ Namespace Programming.ServerApi
         Private Sub spellButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim spell As New SpellCheckerService
             Dim host As String = Request.Url.Host
-            Dim ws As String = Me.Page.ResolveUrl("~/Spell/Examples/Programming/ServerApi/SpellCheckerServiceCS.asmx")
+            Dim ws As String = Me.Page.ResolveUrl("~/Programming/ServerApi/SpellCheckerServiceVB.asmx")
             spell.Url = String.Concat("http://", host, ws)
             Dim errors As SpellCheckError() = spell.SpellCheckText(text.Text)
             results.DataSource = errors

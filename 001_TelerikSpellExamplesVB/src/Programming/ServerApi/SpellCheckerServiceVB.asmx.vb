@@ -12,7 +12,7 @@ Namespace Programming.ServerApi
     ''' rather than by the SOAPAction header.
     ''' </summary>
     <System.Web.Services.Protocols.SoapDocumentService(RoutingStyle:=System.Web.Services.Protocols.SoapServiceRoutingStyle.RequestElement), _
-     WebService(Namespace:="http://spellexamples.example/SpellExamplesVB/SpellCheckerServiceVB")> _
+     WebService(Namespace:="http://tempuri.org/")> _
     Public Class SpellCheckerServiceVB
         Inherits System.Web.Services.WebService
 
