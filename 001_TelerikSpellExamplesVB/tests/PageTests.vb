@@ -74,4 +74,42 @@ Public Class PageTests
         Assert.Equal({"mistaek", "anothr"}, From m As Match In Regex.Matches(page, "wordLabel_\d"" [^>]*>([^<]*)<") Select m.Groups(1).Value)
         Assert.Contains("<option value=""another"">", page)
     End Sub
+
+    <Fact>
+    Public Sub SkinPickedRestylesTheSpellControl()
+        Const path As String = "/Skin/Default.aspx"
+        Dim page As String = GetPage(path)
+        Assert.Contains("Skins/Default/Spell.css", page)
+
+        page = Post(path, page, "RadioButtonList1", "Office", "__EVENTTARGET", "RadioButtonList1_1")
+        Assert.Contains("Skins/Office/Spell.css", page)
+        Assert.Contains("value=""Office"" checked=""checked""", page)
+    End Sub
+
+    <Fact>
+    Public Sub WhatsNewSavesOnlyASpelledText()
+        Const path As String = "/WhatsNew/Default.aspx"
+        Dim page As String = GetPage(path)
+
+        Dim saved As String = Post(path, page, "textBox1", "Thisz is rong.", "__EVENTTARGET", "saveButton")
+        Assert.DoesNotContain("Thank you.", saved)
+        Assert.Contains("The text has spelling mistakes", saved)
+        Assert.Contains("Thank you.", Post(path, page, "textBox1", "This is right.", "__EVENTTARGET", "saveButton"))
+
+        Const email As String = "Write to jdoez@exampel.com"
+        Assert.DoesNotContain("Thank you.", Post(path, page, "textBox1", email, "__EVENTTARGET", "saveButton"))
+        page = Post(path, page, "ignoreEmails", "on", "__EVENTTARGET", "ignoreEmails")
+        Assert.Contains("Thank you.", Post(path, page, "ignoreEmails", "on", "textBox1", email, "__EVENTTARGET", "saveButton"))
+    End Sub
+
+    <Fact>
+    Public Sub WhatsNewPhoneticSwitchesTheSuggestions()
+        Const path As String = "/WhatsNew/Default.aspx"
+        Dim page As String = Post(path, GetPage(path), "phoneticAlgorithm", "on", "__EVENTTARGET", "phoneticAlgorithm")
+        Dim result As String = Post(path, page, "phoneticAlgorithm", "on", "__CALLBACKID", "spell1", "__CALLBACKPARAM", "cdelibirate")
+
+        Assert.Contains("""deliberate""", result)
+        Assert.DoesNotContain("""liberate""", result)
+        Assert.Contains("""liberate""", Post(path, GetPage(path), "__CALLBACKID", "spell1", "__CALLBACKPARAM", "cdelibirate"))
+    End Sub
 End Class
