@@ -3,7 +3,8 @@
 # example site's pages over HTTP against the site that serve.sh starts (and stops again).
 set -e
 cd "$(dirname "$0")"
-xunit="mono $HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+packages=$(dotnet nuget locals global-packages --list | sed "s/^global-packages: //")
+xunit="mono ${packages}xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 for part in 002_TelerikWebControls 003_TelerikWebControls; do
 	dotnet build -nologo -v q $part/tests
 	$xunit $part/tests/bin/Telerik.WebControls.Tests.dll -noshadow
