@@ -5,9 +5,10 @@ Public Class PageTests
     <Fact>
     Public Sub ClientSideEventsApplySetsTheCheckedHooks()
         Const path As String = "/ClientSideEvents/Default.aspx"
-        Dim page As String = Post(path, GetPage(path), "CheckStarted", "on", "CheckCancelled", "on", "ApplyFilter", "Apply")
+        Dim page As String = Post(path, GetPage(path), "CheckStarted", "on", "CheckCancelled", "on", "WordIgnored", "on", "ChangeUndone", "on", "ApplyFilter", "Apply")
 
         Assert.Contains("""started"":""onCheckStarted"",""finished"":"""",""cancelled"":""onCheckCancelled"",""closing"":""""", page)
+        Assert.Contains("""corrected"":"""",""ignored"":""onWordIgnored"",""wordAdded"":"""",""ignoreUndone"":"""",""changeUndone"":""onChangeUndone""", page)
     End Sub
 
     <Fact>

@@ -1,8 +1,8 @@
 ''' <summary>
-''' Requests to the example site, started on port 80 by serve.sh.
+''' Requests to the example site, started by serve.sh on the port that PORT names, or on port 80.
 ''' </summary>
 Public Module Site
-    Public Const Root As String = "http://localhost"
+    Public ReadOnly Root As String = "http://localhost:" & If(Environment.GetEnvironmentVariable("PORT"), "80")
 
     Public Function GetPage(ByVal path As String) As String
         Using client As New WebClient()

@@ -146,6 +146,81 @@ namespace Telerik.WebControls
 		}
 
 		/// <summary>
+		/// Gets or sets the client-side function called when a mistake is changed.
+		/// </summary>
+		public string OnClientWordCorrected
+		{
+			get
+			{
+				return (string)this.ViewState["OnClientWordCorrected"] ?? string.Empty;
+			}
+			set
+			{
+				this.ViewState["OnClientWordCorrected"] = value;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the client-side function called when a mistake is ignored.
+		/// </summary>
+		public string OnClientWordIgnored
+		{
+			get
+			{
+				return (string)this.ViewState["OnClientWordIgnored"] ?? string.Empty;
+			}
+			set
+			{
+				this.ViewState["OnClientWordIgnored"] = value;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the client-side function called when a word is added to the custom dictionary.
+		/// </summary>
+		public string OnClientCustomWordAdded
+		{
+			get
+			{
+				return (string)this.ViewState["OnClientCustomWordAdded"] ?? string.Empty;
+			}
+			set
+			{
+				this.ViewState["OnClientCustomWordAdded"] = value;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the client-side function called when an ignore is undone.
+		/// </summary>
+		public string OnClientIgnoreUndone
+		{
+			get
+			{
+				return (string)this.ViewState["OnClientIgnoreUndone"] ?? string.Empty;
+			}
+			set
+			{
+				this.ViewState["OnClientIgnoreUndone"] = value;
+			}
+		}
+
+		/// <summary>
+		/// Gets or sets the client-side function called when a change is undone.
+		/// </summary>
+		public string OnClientChangeUndone
+		{
+			get
+			{
+				return (string)this.ViewState["OnClientChangeUndone"] ?? string.Empty;
+			}
+			set
+			{
+				this.ViewState["OnClientChangeUndone"] = value;
+			}
+		}
+
+		/// <summary>
 		/// Creates a checker with the control's settings over ~/RadControls/Spell/TDF.
 		/// </summary>
 		internal SpellChecker CreateSpellChecker()
@@ -198,6 +273,11 @@ namespace Telerik.WebControls
 				finished = this.OnClientCheckFinished,
 				cancelled = this.OnClientCheckCancelled,
 				closing = this.OnClientDialogClosing,
+				corrected = this.OnClientWordCorrected,
+				ignored = this.OnClientWordIgnored,
+				wordAdded = this.OnClientCustomWordAdded,
+				ignoreUndone = this.OnClientIgnoreUndone,
+				changeUndone = this.OnClientChangeUndone,
 				canAdd = this.CustomDictionarySourceTypeName.Length > 0
 			});
 			string callback = this.Page.ClientScript.GetCallbackEventReference(this, "arg", "done", "cfg", true);

@@ -1,10 +1,11 @@
 /*
  * Runs spell checks through a hidden Word application that holds one current document. Setting
- * Text adds a fresh document, fills it and tags its content with the current Language. GetWord and
- * WordCount then read that document's words by zero-based index, while CheckWord and
+ * Text closes it, adds a fresh one, fills it and tags its content with the current Language.
+ * GetWord and WordCount then read that document's words by zero-based index, while CheckWord and
  * GetSuggestions find a word by matching its trimmed text against the document's words before
- * asking Word about that range. The WordIgnoreOptions flags decide which checks are skipped, and
- * Close quits the application, which the finalizer also calls.
+ * asking Word about that range, or CheckWord about the word alone where none matches. The
+ * WordIgnoreOptions flags decide which checks are skipped, and Close quits the application, which
+ * the finalizer also calls.
  */
 using Microsoft.Office.Interop.Word;
 using System.Reflection;
@@ -82,8 +83,10 @@ namespace Telerik.WebControls
 
 		private void SetDocumentText(string text)
 		{
-			// Each assignment adds a new document rather than clearing the current one; earlier
-			// documents stay open in the hidden application until Close quits it.
+			// Each assignment closes the current document unsaved and adds a new one, so no earlier
+			// document stays open in the hidden application.
+			object doNotSave = false;
+			this.document.Close(ref doNotSave, ref missing, ref missing);
 			this.CreateDocument();
             Word.Range sel = this.document.Content;
 
@@ -174,8 +177,13 @@ namespace Telerik.WebControls
 			if (this.CheckForRepeatWords && current.Word == previous.Word)
 				return false;
 
-			// With capital checks turned off, a capitalised word is accepted without asking Word.
+			// With capital checks turned off, a capitalised word is accepted without asking Word,
+			// and likewise an all-caps word or a word with digits when those checks are off.
 			if (!this.CheckCapital && current.StartsWithUpper())
+				return true;
+			if (!this.CheckAllCaps && current.AllUpper())
+				return true;
+			if (!this.CheckWordsWNumbers && current.Word.IndexOfAny("0123456789".ToCharArray()) >= 0)
 				return true;
 
 			MicrosoftTextWord msoWord = null;
@@ -189,6 +197,10 @@ namespace Telerik.WebControls
                     break;
                 }
             }
+
+			// A word that is not in the document, e.g. one from an earlier Text, is checked on its own.
+			if (msoWord == null)
+				return this.GetSuggestionsForString(current.Word).SpellingErrorType == WdSpellingErrorType.wdSpellingCorrect;
 
 			Word.Range r = msoWord.Container;
 

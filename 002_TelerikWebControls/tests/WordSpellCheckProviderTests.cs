@@ -23,6 +23,10 @@ namespace Telerik.WebControls.Tests
 			Assert.Contains("have", provider.GetSuggestions(provider.GetWord(2)));
 			Assert.Empty(provider.GetSuggestions(provider.GetWord(1)));
 
+			ITextWord earlier = provider.GetWord(2);
+			provider.Text = "A new text";
+			Assert.False(provider.CheckWord(earlier, provider.GetWord(0)));
+
 			provider.Close();
 			Assert.Equal(string.Empty, provider.Text);
 		}

@@ -1,8 +1,9 @@
 /*
- * Holds text in a hidden Word instance and checks its spelling: assigning Text adds a fresh
- * document, fills it and tags it with the current language, and words are then read by zero-based
- * index, checked or given suggestions. CheckWord and GetAppSuggestions find a word by scanning the
- * document for the first range whose trimmed text equals it, so Text must be set before checking.
+ * Holds text in a hidden Word instance and checks its spelling: assigning Text closes the current
+ * document, adds a fresh one, fills it and tags it with the current language, and words are then
+ * read by zero-based index, checked or given suggestions. CheckWord and GetAppSuggestions find a
+ * word by scanning the document for the first range whose trimmed text equals it; CheckWord checks
+ * a word that none matches on its own.
  * Each ignore flag in WordIgnoreOptions is turned into a Check property that is true while the
  * flag is absent. Close quits Word and is also run by the finalizer.
  */
@@ -88,8 +89,10 @@ namespace Telerik.WebControls
 
 		private void SetDocumentText(string text)
 		{
-			// Every assignment adds a new document, so words are always read from the latest text
-			// only.
+			// Every assignment closes the current document unsaved and adds a new one, so words are
+			// always read from the latest text only and no old document stays open.
+			object doNotSave = false;
+			document.Close(ref doNotSave, ref missing, ref missing);
 			CreateDocument();
 
 			Range range = document.Content;
@@ -180,6 +183,12 @@ namespace Telerik.WebControls
 					return true;
 			}
 
+			// Likewise for all-caps words and words with digits when those checks are off.
+			if (!CheckAllCaps && current.AllUpper())
+				return true;
+			if (!CheckWordsWNumbers && current.Word.IndexOfAny("0123456789".ToCharArray()) >= 0)
+				return true;
+
 			MicrosoftTextWord word = null;
 			// Only the first match is used, so a word that appears twice is always judged by its
 			// earliest occurrence.
@@ -192,6 +201,10 @@ namespace Telerik.WebControls
 				}
 			}
 						
+			// A word that is not in the document, e.g. before Text is set, is checked on its own.
+			if (word == null)
+				return GetSuggestionsForString(current.Word).SpellingErrorType == WdSpellingErrorType.wdSpellingCorrect;
+
 			Range container = word.Container;
 			return container.SpellingErrors.Count == 0;
 		}

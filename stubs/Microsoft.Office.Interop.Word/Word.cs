@@ -51,6 +51,9 @@ namespace Microsoft.Office.Interop.Word
 
 		public bool LanguageDetected { get; set; }
 
+		/// <summary>A document of the stand-in holds nothing to release.</summary>
+		public void Close(ref object saveChanges, ref object originalFormat, ref object routeDocument) { }
+
 		public Range Content { get { return new Range(this, 0, Text.Length); } }
 
 		/// <summary>Word splits text into words with their trailing spaces, and punctuation on its own.</summary>

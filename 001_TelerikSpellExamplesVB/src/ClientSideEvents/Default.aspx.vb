@@ -23,6 +23,11 @@ Namespace ClientSideEvents
             spell1.OnClientCheckFinished = GetConditionalValue(CheckFinished.Checked, "onCheckFinished", String.Empty)
             spell1.OnClientCheckCancelled = GetConditionalValue(CheckCancelled.Checked, "onCheckCancelled", String.Empty)
             spell1.OnClientDialogClosing = GetConditionalValue(DialogClosing.Checked, "onDialogClosing", String.Empty)
+            spell1.OnClientWordCorrected = GetConditionalValue(WordCorrected.Checked, "onWordCorrected", String.Empty)
+            spell1.OnClientWordIgnored = GetConditionalValue(WordIgnored.Checked, "onWordIgnored", String.Empty)
+            spell1.OnClientCustomWordAdded = GetConditionalValue(CustomWordAdded.Checked, "onCustomWordAdded", String.Empty)
+            spell1.OnClientIgnoreUndone = GetConditionalValue(IgnoreUndone.Checked, "onIgnoreUndone", String.Empty)
+            spell1.OnClientChangeUndone = GetConditionalValue(ChangeUndone.Checked, "onChangeUndone", String.Empty)
         End Sub
 
         Private Function GetConditionalValue(ByVal condition As Boolean, ByVal trueValue As String, ByVal falseValue As String) As String

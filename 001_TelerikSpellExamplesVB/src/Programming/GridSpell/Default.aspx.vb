@@ -83,8 +83,11 @@ Namespace Programming.GridSpell
             Dim myCommand As OleDbCommand
             myCommand = New OleDbCommand("DELETE FROM News WHERE NewsID = @nid", myConnect)
             myCommand.Parameters.Add("nid", id)
-            myCommand.ExecuteNonQuery()
-            myConnect.Close()
+            Try
+                myCommand.ExecuteNonQuery()
+            Finally
+                myConnect.Close()
+            End Try
 
             ReadAllRecords()
         End Sub 'MyDataGrid_Delete

@@ -28,14 +28,14 @@ Namespace Programming.ServerApi
         End Sub
         
         ''' <summary>
-        ''' The proxy is pointed at the service on the host of the current request instead of its
-        ''' configured address.
+        ''' The proxy is pointed at the service on the scheme, host and port of the current request
+        ''' instead of its configured address.
         ''' </summary>
         Private Sub spellButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim spell As New SpellCheckerService
-            Dim host As String = Request.Url.Host
+            Dim host As String = Request.Url.GetLeftPart(UriPartial.Authority)
             Dim ws As String = Me.Page.ResolveUrl("~/Programming/ServerApi/SpellCheckerServiceVB.asmx")
-            spell.Url = String.Concat("http://", host, ws)
+            spell.Url = String.Concat(host, ws)
             Dim errors As SpellCheckError() = spell.SpellCheckText(text.Text)
             results.DataSource = errors
             results.DataBind()

@@ -20,15 +20,17 @@ Namespace Global.Telerik.SpellExamplesVBNET.Programming.CustomDictionary
 
         ''' <summary>
         ''' The list is created on first use or after the cache has dropped it, and any words added
-        ''' before that are gone.
+        ''' before that are gone. It is created under a lock and synchronized, as requests share it.
         ''' </summary>
         Private ReadOnly Property WordsList() As ArrayList
             Get
-                ' check if the list is null (empty cache)
-                If HttpContext.Current.Cache("words") Is Nothing Then
-                    HttpContext.Current.Cache("words") = New ArrayList
-                End If
-                Return CType(HttpContext.Current.Cache("words"), ArrayList)
+                SyncLock GetType(CustomSource)
+                    ' check if the list is null (empty cache)
+                    If HttpContext.Current.Cache("words") Is Nothing Then
+                        HttpContext.Current.Cache("words") = ArrayList.Synchronized(New ArrayList)
+                    End If
+                    Return CType(HttpContext.Current.Cache("words"), ArrayList)
+                End SyncLock
             End Get
         End Property
 
