@@ -253,16 +253,16 @@ namespace Telerik.WebControls
 			Range wordRange = word.Container;
 			// Passed as IgnoreUppercase, so it is true exactly when IgnoreAllCaps is set in
 			// WordIgnoreOptions.
-			object checkAllCaps = !CheckAllCaps;
-			return wordRange.GetSpellingSuggestions(ref missing, ref checkAllCaps, ref missing, ref missing, 
+			object ignoreUppercase = !CheckAllCaps;
+			return wordRange.GetSpellingSuggestions(ref missing, ref ignoreUppercase, ref missing, ref missing, 
 				ref missing, ref missing, ref missing, ref missing, ref missing, 
 				ref missing, ref missing, ref missing, ref missing);
 		}
 
 		private SpellingSuggestions GetSuggestionsForString(string word)
 		{
-			object checkAllCaps = !CheckAllCaps; 
-			return application.GetSpellingSuggestions(word, ref missing, ref checkAllCaps, 
+			object ignoreUppercase = !CheckAllCaps; 
+			return application.GetSpellingSuggestions(word, ref missing, ref ignoreUppercase, 
 				ref missing, ref missing, ref missing, ref missing, 
 				ref missing, ref missing, ref missing, ref missing, 
 				ref missing, ref missing, ref missing);
