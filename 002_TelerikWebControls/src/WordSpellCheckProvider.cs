@@ -88,12 +88,12 @@ namespace Telerik.WebControls
 			object doNotSave = false;
 			this.document.Close(ref doNotSave, ref missing, ref missing);
 			this.CreateDocument();
-            Word.Range sel = this.document.Content;
+            Word.Range content = this.document.Content;
 
-			sel.Text = text;
+			content.Text = text;
             // The language is taken at the time the text is set, so a later change to Language
             // only affects words that are wrapped again through MicrosoftTextWord.
-            sel.LanguageID = MicrosoftTextWord.GetLanguage(Language);
+            content.LanguageID = MicrosoftTextWord.GetLanguage(Language);
 		}
 
 		private string GetDocumentText()
