@@ -46,13 +46,13 @@ Namespace Programming.ServerApi
             ' Only data rows carry a SpellCheckError. Header, footer and separator items are
             ' skipped.
             If e.Item.ItemType = ListItemType.Item Or e.Item.ItemType = ListItemType.AlternatingItem Then
-                Dim error_text As SpellCheckError = CType(e.Item.DataItem, SpellCheckError)
+                Dim spellError As SpellCheckError = CType(e.Item.DataItem, SpellCheckError)
                 Dim wordLabel As Label = CType(e.Item.FindControl("wordLabel"), Label)
-                wordLabel.Text = error_text.MistakenWord
+                wordLabel.Text = spellError.MistakenWord
                 Dim suggestions As ListBox = CType(e.Item.FindControl("suggestionsBox"), ListBox)
                 Dim suggestion As String
                 ' Each suggestion becomes one entry in that row's list box.
-                For Each suggestion In error_text.Suggestions
+                For Each suggestion In spellError.Suggestions
                     suggestions.Items.Add(New ListItem(suggestion))
                 Next
             End If
