@@ -17,7 +17,7 @@ Namespace Programming.ServerApi
             MyBase.New()
             Dim urlSetting As String = System.Configuration.ConfigurationSettings.AppSettings("SpellExamplesCS.Programming.ServerApi.SpellCheckerServiceVB")
             If (Not (urlSetting) Is Nothing) Then
-                Me.Url = CType((urlSetting + ""), String)
+                Me.Url = urlSetting
             Else
                 Me.Url = "http://localhost/spellQSF/Spell/Examples/Programming/ServerApi/SpellCheckerServiceVB.asmx"
             End If
