@@ -18,7 +18,7 @@ namespace Telerik.WebControls
 	internal class MicrosoftTextWord : ITextWord
 	{
 		/// <summary>
-		/// Creates a new instance of Microsoft the MicrosoftTextWord class using the specified range and language.
+		/// Creates a new instance of the MicrosoftTextWord class using the specified range and language.
 		/// </summary>
 		/// <param name="container">The MsWord range structure containing the Word.</param>
 		/// <param name="languageName"></param>

@@ -23,7 +23,7 @@ namespace Telerik.WebControls
 		}
 
 		/// <summary>
-		/// Gets a HTML-encoded the value of the container.
+		/// Gets the HTML-encoded value of the container.
 		/// </summary>
 		public string HtmlWord
 		{
@@ -107,7 +107,7 @@ namespace Telerik.WebControls
 		}
 
 		/// <summary>
-		/// Checks if the world is fully in uppercase
+		/// Checks if the word is fully in uppercase
 		/// </summary>
 		/// <returns>True/false</returns>
 		public bool AllUpper()
@@ -118,7 +118,7 @@ namespace Telerik.WebControls
 		}
 
 		/// <summary>
-		/// Makes upppercase all the characters in the word.
+		/// Makes all the characters in the word uppercase.
 		/// </summary>
 		public void MakeUpper()
 		{
